@@ -134,6 +134,15 @@ Public Class EMR_DiabeticPassportSettings
         SaveTemplate()
     End Sub
 
+    Protected Sub rptTemplate_ItemCreated(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.RepeaterItemEventArgs) Handles rptTemplate.ItemCreated
+        ' Mono empties an HtmlSelect bound with no DataSource; a copy of its own options keeps them.
+        If e.Item.ItemType = ListItemType.Item Or e.Item.ItemType = ListItemType.AlternatingItem Then
+            For Each cmb As HtmlSelect In {e.Item.FindControl("cmbResultType"), e.Item.FindControl("cmbFieldType")}
+                cmb.DataSource = New ArrayList(cmb.Items) : cmb.DataTextField = "Text" : cmb.DataValueField = "Value"
+            Next
+        End If
+    End Sub
+
     Protected Sub rptTemplate_ItemDataBound(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.RepeaterItemEventArgs) Handles rptTemplate.ItemDataBound
         Dim objGen As New GenFunction
         Try
