@@ -42,7 +42,7 @@ nginx -c "$run/nginx.conf" &
 nginx=$!
 trap 'kill $nginx $mono 2>/dev/null; rm -rf "$run"' EXIT
 trap 'exit 130' INT TERM
-for i in $(seq 60); do curl -s -o /dev/null http://127.0.0.1:8080/SignIn.axd && break; sleep 1; done
+for i in $(seq 60); do curl -sf -o /dev/null http://127.0.0.1:8080/SignIn.axd && break; sleep 1; done
 echo "Sign in: http://127.0.0.1:8080/SignIn.axd?ReturnUrl=/EMR/DiabeticPassportSettings.aspx"
 if [ "$1" = test ]; then
     dotnet test tests/Tests.vbproj
