@@ -26,6 +26,32 @@
                    width: 96%;
             }
         </style>
+        <script type="text/javascript">
+            // The save's answers and its checks reach the user here.
+            function ShowError(type, message) {
+                alert(message);
+            }
+            // The save reads the hidden copies of the boxes that the user edits: keep them in step. The
+            // procedure's box holds its name and the copy its code, so only emptying the box clears the code.
+            document.addEventListener('input', function (e) {
+                var copy = { txtOrder: 'hdnOrder', txtVitals: 'hdnField', txtProcedure: 'hdnPdcode' }[(e.target.name || '').split('$').pop()];
+                if (copy && (copy != 'hdnPdcode' || e.target.value == ''))
+                    document.getElementsByName(e.target.name.replace(/[^$]*$/, copy))[0].value = e.target.value;
+            });
+            // Close[Alt+O] closes the window without posting the form; Alt+S saves.
+            document.addEventListener('click', function (e) {
+                if (e.target.id == 'btClose') {
+                    e.preventDefault();
+                    window.close();
+                }
+            });
+            document.addEventListener('keydown', function (e) {
+                if (e.altKey && e.keyCode == 83) {
+                    e.preventDefault();
+                    document.getElementById('btSave').click();
+                }
+            });
+        </script>
 </head>
 <body>
     <form id="form1" runat="server">
