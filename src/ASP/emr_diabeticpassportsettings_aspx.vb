@@ -255,8 +255,8 @@ Namespace ASP
         End Function
 
         ''' <summary>
-        ''' hdnField and txtVitals both take DPC_VITALFIELD. The hidden copy keeps the value as it
-        ''' was bound, and the text box carries whatever the user typed.
+        ''' hdnField and txtVitals both take DPC_VITALFIELD. The page's script copies what the user
+        ''' types in the text box into the hidden copy, which the save reads.
         ''' </summary>
         Public Sub __DataBinding__control15(ByVal sender As Object, ByVal e As EventArgs)
             Dim item As RepeaterItem
@@ -277,8 +277,8 @@ Namespace ASP
         End Function
 
         ''' <summary>
-        ''' hdnOrder and txtOrder are both bound to DPN_ORDER. Only txtOrder can be edited, so after
-        ''' an edit the two post back different values.
+        ''' hdnOrder and txtOrder are both bound to DPN_ORDER. Only txtOrder can be edited; the page's
+        ''' script copies an edit into hdnOrder, which the save reads.
         ''' </summary>
         Public Sub __DataBinding__control16(ByVal sender As Object, ByVal e As EventArgs)
             Dim item As RepeaterItem
