@@ -12,7 +12,8 @@ Imports Xunit
 Public Class SettingsPageTests
     Implements IDisposable
 
-    Const Page As String = "http://127.0.0.1:8080/EMR/DiabeticPassportSettings.aspx"
+    Const Site As String = "http://127.0.0.1:8080"
+    Const Page As String = "/EMR/DiabeticPassportSettings.aspx"
     Shared ReadOnly SiteRoot As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../src"))
     Shared ReadOnly Settings As XDocument = XDocument.Load(Path.Combine(SiteRoot, "web.config"))
     Shared ReadOnly ConnectionString As String = Settings.Descendants("add").First(Function(a) a.@name = "CAS").@connectionString
@@ -46,9 +47,9 @@ Public Class SettingsPageTests
     End Function
 
     ''' <summary>Signs in through the stand-in, which returns to the page; html is the page.</summary>
-    Private Shared Function Open(ByVal url As String, ByRef html As String) As HttpClient
+    Private Shared Function Open(ByVal query As String, ByRef html As String) As HttpClient
         Dim client As New HttpClient(New HttpClientHandler With {.CookieContainer = New CookieContainer()})
-        html = client.GetStringAsync("http://127.0.0.1:8080/SignIn.axd?UserCode=TESTER&ReturnUrl=" & WebUtility.UrlEncode(url.Substring(21))).Result
+        html = client.GetStringAsync(Site & "/SignIn.axd?UserCode=TESTER&ReturnUrl=" & WebUtility.UrlEncode(Page & query)).Result
         Return client
     End Function
 
@@ -69,9 +70,9 @@ Public Class SettingsPageTests
         Return form.First(Function(f) f.Key.EndsWith("$hdnName") And f.Value = "test " & desc).Key.Replace("hdnName", "")
     End Function
 
-    Private Shared Function Save(ByVal client As HttpClient, ByVal url As String, ByVal form As Dictionary(Of String, String)) As String
+    Private Shared Function Save(ByVal client As HttpClient, ByVal query As String, ByVal form As Dictionary(Of String, String)) As String
         form("__EVENTTARGET") = "btSave"
-        Return client.PostAsync(url, New FormUrlEncodedContent(form)).Result.Content.ReadAsStringAsync().Result
+        Return client.PostAsync(Site & Page & query, New FormUrlEncodedContent(form)).Result.Content.ReadAsStringAsync().Result
     End Function
 
     <Theory>
@@ -84,7 +85,7 @@ Public Class SettingsPageTests
             AddRow(t, t & " text", "", "BP", 2, "B", "D", "")
         Next
         Dim html As String = Nothing
-        Open(Page & If(query = "", "", "?Type=" & query), html)
+        Open(If(query = "", "", "?Type=" & query), html)
 
         Assert.Matches("id=""divTitle""[^>]*>\s*" & title & "</div>", html)
         For Each t As String In {"D", "C", "S"}
@@ -101,10 +102,10 @@ Public Class SettingsPageTests
     Public Sub Save_StoresTheEditedRowsWithTheUser()
         AddRow("Q", "pulse", "", "PULSE", 1, "N", "T", "")
         Dim html As String = Nothing
-        Dim client = Open(Page & "?Type=Q", html), form = FormOf(html), row = RowOf(form, "pulse")
+        Dim client = Open("?Type=Q", html), form = FormOf(html), row = RowOf(form, "pulse")
         form(row & "hdnOrder") = "7" : form(row & "hdnField") = "BP" : form(row & "cmbResultType") = "V" : form(row & "cmbFieldType") = "L" : form(row & "txtDropdownData") = "a,'b'"
 
-        html = Save(client, Page & "?Type=Q", form)
+        html = Save(client, "?Type=Q", form)
 
         Assert.Contains("ShowError('Info','Data Saved Successfully');", html)
         Assert.Equal({"7", "BP", "V", "L", "a,b", "TESTER"}, {"dpn_order", "dpc_vitalfield", "dpc_resulttype", "dpc_fieldtype", "dpc_dropdowndata", "us_code"}.Select(Function(c) Stored("pulse", c)))
@@ -114,7 +115,7 @@ Public Class SettingsPageTests
     <Fact>
     Public Sub Page_SendsAVisitorWithNoSessionToSignIn()
         Using client As New HttpClient(New HttpClientHandler With {.AllowAutoRedirect = False})
-            Dim answer = client.GetAsync(Page & "?Type=C").Result
+            Dim answer = client.GetAsync(Site & Page & "?Type=C").Result
             Assert.Equal(HttpStatusCode.Found, answer.StatusCode)
             Assert.Equal("/SignIn.axd?ReturnUrl=%2fEMR%2fDiabeticPassportSettings.aspx%3fType%3dC", answer.Headers.Location.OriginalString)
         End Using
@@ -130,9 +131,9 @@ Public Class SettingsPageTests
         If pdCode IsNot Nothing Then AddRow("Z", "failing", pdCode, vitals, 2, "N", fieldType, "")
         If message = "Enter Details" Then Sql("DELETE FROM diabetic_passport_master WHERE dpc_type = 'Z'")
         Dim html As String = Nothing
-        Dim client = Open(Page & "?Type=Z", html)
+        Dim client = Open("?Type=Z", html)
 
-        html = Save(client, Page & "?Type=Z", FormOf(html))
+        html = Save(client, "?Type=Z", FormOf(html))
 
         Assert.Contains("ShowError('Warning','" & message & "');", html)
         Assert.Equal("", Stored("valid", "us_code"))
@@ -144,11 +145,11 @@ Public Class SettingsPageTests
         AddRow("Q", "first", "", "BP", 1, "N", "T", "")
         AddRow("Q", "second", "", "", 2, "N", "T", "")
         Dim html As String = Nothing
-        Dim client = Open(Page & "?Type=Q", html), form = FormOf(html)
+        Dim client = Open("?Type=Q", html), form = FormOf(html)
         form(RowOf(form, "first") & "hdnOrder") = "9"
         form(RowOf(form, "second") & "hdnPdcode") = "NO SUCH PROCEDURE"
 
-        Assert.Contains("ShowError('Warning','Failed to save Data');", Save(client, Page & "?Type=Q", form))
+        Assert.Contains("ShowError('Warning','Failed to save Data');", Save(client, "?Type=Q", form))
         Assert.Equal("1", Stored("first", "dpn_order"))
     End Sub
 
@@ -156,11 +157,11 @@ Public Class SettingsPageTests
     Public Sub Save_WritesAnErrorInItsHandlerToTheLog()
         AddRow("Q", "order", "", "BP", 1, "N", "T", "")
         Dim html As String = Nothing
-        Dim client = Open(Page & "?Type=Q", html), form = FormOf(html)
+        Dim client = Open("?Type=Q", html), form = FormOf(html)
         form(RowOf(form, "order") & "hdnOrder") = "99999999999"
         Dim logged As Long = If(File.Exists(LogFile), New FileInfo(LogFile).Length, 0)
 
-        Save(client, Page & "?Type=Q", form)
+        Save(client, "?Type=Q", form)
 
         Assert.Matches("Method : SaveTemplate , Exception: .*overflow[\s\S]*System.OverflowException", File.ReadAllText(LogFile).Substring(CInt(logged)))
         Assert.Equal("1", Stored("order", "dpn_order"))
