@@ -127,9 +127,10 @@ Public Class SettingsPageTests
     <InlineData("", "BP", "L", "Enter List Data")>
     <InlineData(Nothing, Nothing, Nothing, "Enter Details")>
     Public Sub Save_StopsAtTheFirstRowThatFailsACheck(ByVal pdCode As String, ByVal vitals As String, ByVal fieldType As String, ByVal message As String)
-        AddRow("Z", "valid", "", "BP", 1, "N", "T", "")
-        If pdCode IsNot Nothing Then AddRow("Z", "failing", pdCode, vitals, 2, "N", fieldType, "")
-        If message = "Enter Details" Then Sql("DELETE FROM diabetic_passport_master WHERE dpc_type = 'Z'")
+        If pdCode IsNot Nothing Then
+            AddRow("Z", "valid", "", "BP", 1, "N", "T", "")
+            AddRow("Z", "failing", pdCode, vitals, 2, "N", fieldType, "")
+        End If
         Dim html As String = Nothing
         Dim client = Open("?Type=Z", html)
 
@@ -137,7 +138,8 @@ Public Class SettingsPageTests
 
         Assert.Contains("ShowError('Warning','" & message & "');", html)
         Assert.Equal("", Stored("valid", "us_code"))
-        If message = "Enter List Data" Then Assert.True(FormOf(html).ContainsKey(RowOf(FormOf(html), "failing") & "txtDropdownData"))
+        Dim answer = FormOf(html)
+        If message = "Enter List Data" Then Assert.True(answer.ContainsKey(RowOf(answer, "failing") & "txtDropdownData"))
     End Sub
 
     <Fact>
