@@ -70,9 +70,9 @@ Public Class EMR_DiabeticPassportSettings
             With rptTemplate
                 For ictr As Integer = 0 To .Items.Count - 1
                     ' Rows are checked in order and the first failing row stops the save, so
-                    ' nothing is saved unless every row passes. A row with both a procedure code
-                    ' and a vital field is rejected here.
-                    If (Not (CType(.Items(ictr).FindControl("hdnPdcode"), HtmlInputHidden).Value.Trim = "") And Not (CType(.Items(ictr).FindControl("hdnField"), HtmlInputHidden).Value.Trim = "")) Then
+                    ' nothing is saved unless every row passes. A row with neither a procedure code
+                    ' nor a vital field is rejected here.
+                    If ((CType(.Items(ictr).FindControl("hdnPdcode"), HtmlInputHidden).Value.Trim = "") And (CType(.Items(ictr).FindControl("hdnField"), HtmlInputHidden).Value.Trim = "")) Then
                         RunScript("ShowError('Warning','Enter any procedure or Vitals');", False)
                         CType(.Items(ictr).FindControl("txtProcedure"), HtmlInputText).Focus()
                         Exit Sub

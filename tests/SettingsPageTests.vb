@@ -103,12 +103,12 @@ Public Class SettingsPageTests
         AddRow("Q", "pulse", "", "PULSE", 1, "N", "T", "")
         Dim html As String = Nothing
         Dim client = Open("?Type=Q", html), form = FormOf(html), row = RowOf(form, "pulse")
-        form(row & "hdnOrder") = "7" : form(row & "hdnField") = "BP" : form(row & "cmbResultType") = "V" : form(row & "cmbFieldType") = "L" : form(row & "txtDropdownData") = "a,'b'"
+        form(row & "hdnOrder") = "7" : form(row & "hdnPdcode") = "TESTPROC" : form(row & "hdnField") = "F" : form(row & "cmbResultType") = "V" : form(row & "cmbFieldType") = "L" : form(row & "txtDropdownData") = "a,'b'"
 
         html = Save(client, "?Type=Q", form)
 
         Assert.Contains("ShowError('Info','Data Saved Successfully');", html)
-        Assert.Equal({"7", "BP", "V", "L", "a,b", "TESTER"}, {"dpn_order", "dpc_vitalfield", "dpc_resulttype", "dpc_fieldtype", "dpc_dropdowndata", "us_code"}.Select(Function(c) Stored("pulse", c)))
+        Assert.Equal({"7", "TESTPROC", "F", "V", "L", "a,b", "TESTER"}, {"dpn_order", "pd_code", "dpc_vitalfield", "dpc_resulttype", "dpc_fieldtype", "dpc_dropdowndata", "us_code"}.Select(Function(c) Stored("pulse", c)))
         Assert.Contains("value=""a,b""", html)
     End Sub
 
@@ -122,7 +122,7 @@ Public Class SettingsPageTests
     End Sub
 
     <Theory>
-    <InlineData("TESTPROC", "BP", "T", "Enter any procedure or Vitals")>
+    <InlineData("", "", "T", "Enter any procedure or Vitals")>
     <InlineData("", "F", "T", "Enter any procedure")>
     <InlineData("", "BP", "L", "Enter List Data")>
     <InlineData(Nothing, Nothing, Nothing, "Enter Details")>
