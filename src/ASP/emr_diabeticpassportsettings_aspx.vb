@@ -169,11 +169,11 @@ Namespace ASP
             literal.TemplateControl = Me
             literal.SetStaticString(0, vbCrLf & "                            <tr class=""TableData"">" & vbCrLf & "                                <td style=""width: 2%;"">" & vbCrLf & "                                    ")
             literal.SetStaticString(1, vbCrLf & "                                    ")
-            AddHandler literal.DataBinding, AddressOf Me.__DataBind__control11
+            AddHandler literal.DataBinding, AddressOf Me.__DataBinding__control11
             Return literal
         End Function
 
-        Public Sub __DataBind__control11(ByVal sender As Object, ByVal e As EventArgs)
+        Public Sub __DataBinding__control11(ByVal sender As Object, ByVal e As EventArgs)
             Dim item As RepeaterItem
             Dim literal As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
             ' BindingContainer is only a RepeaterItem inside the item template. Attaching this
@@ -408,11 +408,11 @@ Namespace ASP
             ' opened.
             literal.SetStaticString(0, vbCrLf & "                                </td>" & vbCrLf & "                                <td style=""width: 20%;"">" & vbCrLf & "                                    ")
             literal.SetStaticString(1, vbCrLf & "                                </td>" & vbCrLf & "                                <td style=""width: 25%;"">" & vbCrLf & "                                     ")
-            AddHandler literal.DataBinding, AddressOf Me.__DataBind__control23
+            AddHandler literal.DataBinding, AddressOf Me.__DataBinding__control23
             Return literal
         End Function
 
-        Public Sub __DataBind__control23(ByVal sender As Object, ByVal e As EventArgs)
+        Public Sub __DataBinding__control23(ByVal sender As Object, ByVal e As EventArgs)
             Dim item As RepeaterItem
             Dim literal As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
             item = CType(literal.BindingContainer, RepeaterItem)
