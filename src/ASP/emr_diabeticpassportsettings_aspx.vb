@@ -201,11 +201,10 @@ Namespace ASP
             Dim item As RepeaterItem
             Dim hidden As HtmlInputHidden = CType(sender, HtmlInputHidden)
             item = CType(hidden.BindingContainer, RepeaterItem)
-            Dim dataItem As Object = item.DataItem
-            ' dataItem is Object, so the lookup is late-bound and needs a data item that takes a
+            ' DataItem is Object, so the lookup is late-bound and needs a data item that takes a
             ' column-name indexer. A column missing from the source throws during DataBind. A
             ' DBNull or Nothing value becomes an empty string.
-            hidden.Value = Convert.ToString(dataItem("DPN_SLNO"), CultureInfo.CurrentCulture)
+            hidden.Value = Convert.ToString(item.DataItem("DPN_SLNO"), CultureInfo.CurrentCulture)
         End Sub
 
         <DebuggerNonUserCode()>
@@ -222,8 +221,7 @@ Namespace ASP
             Dim item As RepeaterItem
             Dim hidden As HtmlInputHidden = CType(sender, HtmlInputHidden)
             item = CType(hidden.BindingContainer, RepeaterItem)
-            Dim dataItem As Object = item.DataItem
-            hidden.Value = Convert.ToString(dataItem("DPC_DESC"), CultureInfo.CurrentCulture)
+            hidden.Value = Convert.ToString(item.DataItem("DPC_DESC"), CultureInfo.CurrentCulture)
         End Sub
 
         <DebuggerNonUserCode()>
@@ -240,8 +238,7 @@ Namespace ASP
             Dim item As RepeaterItem
             Dim hidden As HtmlInputHidden = CType(sender, HtmlInputHidden)
             item = CType(hidden.BindingContainer, RepeaterItem)
-            Dim dataItem As Object = item.DataItem
-            hidden.Value = Convert.ToString(dataItem("DGC_DESC"), CultureInfo.CurrentCulture)
+            hidden.Value = Convert.ToString(item.DataItem("DGC_DESC"), CultureInfo.CurrentCulture)
         End Sub
 
         <DebuggerNonUserCode()>
@@ -262,8 +259,7 @@ Namespace ASP
             Dim item As RepeaterItem
             Dim hidden As HtmlInputHidden = CType(sender, HtmlInputHidden)
             item = CType(hidden.BindingContainer, RepeaterItem)
-            Dim dataItem As Object = item.DataItem
-            hidden.Value = Convert.ToString(dataItem("DPC_VITALFIELD"), CultureInfo.CurrentCulture)
+            hidden.Value = Convert.ToString(item.DataItem("DPC_VITALFIELD"), CultureInfo.CurrentCulture)
         End Sub
 
         <DebuggerNonUserCode()>
@@ -284,8 +280,7 @@ Namespace ASP
             Dim item As RepeaterItem
             Dim hidden As HtmlInputHidden = CType(sender, HtmlInputHidden)
             item = CType(hidden.BindingContainer, RepeaterItem)
-            Dim dataItem As Object = item.DataItem
-            hidden.Value = Convert.ToString(dataItem("DPN_ORDER"), CultureInfo.CurrentCulture)
+            hidden.Value = Convert.ToString(item.DataItem("DPN_ORDER"), CultureInfo.CurrentCulture)
         End Sub
 
         <DebuggerNonUserCode()>
@@ -306,8 +301,7 @@ Namespace ASP
             Dim item As RepeaterItem
             Dim hidden As HtmlInputHidden = CType(sender, HtmlInputHidden)
             item = CType(hidden.BindingContainer, RepeaterItem)
-            Dim dataItem As Object = item.DataItem
-            hidden.Value = Convert.ToString(dataItem("DPN_SLNO"), CultureInfo.CurrentCulture)
+            hidden.Value = Convert.ToString(item.DataItem("DPN_SLNO"), CultureInfo.CurrentCulture)
         End Sub
 
         <DebuggerNonUserCode()>
@@ -324,8 +318,7 @@ Namespace ASP
             Dim item As RepeaterItem
             Dim hidden As HtmlInputHidden = CType(sender, HtmlInputHidden)
             item = CType(hidden.BindingContainer, RepeaterItem)
-            Dim dataItem As Object = item.DataItem
-            hidden.Value = Convert.ToString(dataItem("PD_CODE"), CultureInfo.CurrentCulture)
+            hidden.Value = Convert.ToString(item.DataItem("PD_CODE"), CultureInfo.CurrentCulture)
         End Sub
 
         <DebuggerNonUserCode()>
@@ -342,8 +335,7 @@ Namespace ASP
             Dim item As RepeaterItem
             Dim hidden As HtmlInputHidden = CType(sender, HtmlInputHidden)
             item = CType(hidden.BindingContainer, RepeaterItem)
-            Dim dataItem As Object = item.DataItem
-            hidden.Value = Convert.ToString(dataItem("saved"), CultureInfo.CurrentCulture)
+            hidden.Value = Convert.ToString(item.DataItem("saved"), CultureInfo.CurrentCulture)
         End Sub
 
         <DebuggerNonUserCode()>
@@ -360,8 +352,7 @@ Namespace ASP
             Dim item As RepeaterItem
             Dim hidden As HtmlInputHidden = CType(sender, HtmlInputHidden)
             item = CType(hidden.BindingContainer, RepeaterItem)
-            Dim dataItem As Object = item.DataItem
-            hidden.Value = Convert.ToString(dataItem("Removed"), CultureInfo.CurrentCulture)
+            hidden.Value = Convert.ToString(item.DataItem("Removed"), CultureInfo.CurrentCulture)
         End Sub
 
         <DebuggerNonUserCode()>
@@ -378,8 +369,7 @@ Namespace ASP
             Dim item As RepeaterItem
             Dim hidden As HtmlInputHidden = CType(sender, HtmlInputHidden)
             item = CType(hidden.BindingContainer, RepeaterItem)
-            Dim dataItem As Object = item.DataItem
-            hidden.Value = Convert.ToString(dataItem("DPC_ResultType"), CultureInfo.CurrentCulture)
+            hidden.Value = Convert.ToString(item.DataItem("DPC_ResultType"), CultureInfo.CurrentCulture)
         End Sub
 
         <DebuggerNonUserCode()>
@@ -396,8 +386,7 @@ Namespace ASP
             Dim item As RepeaterItem
             Dim hidden As HtmlInputHidden = CType(sender, HtmlInputHidden)
             item = CType(hidden.BindingContainer, RepeaterItem)
-            Dim dataItem As Object = item.DataItem
-            hidden.Value = Convert.ToString(dataItem("DPC_FIELDTYPE"), CultureInfo.CurrentCulture)
+            hidden.Value = Convert.ToString(item.DataItem("DPC_FIELDTYPE"), CultureInfo.CurrentCulture)
         End Sub
 
         <DebuggerNonUserCode()>
@@ -416,8 +405,7 @@ Namespace ASP
             Dim item As RepeaterItem
             Dim literal As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
             item = CType(literal.BindingContainer, RepeaterItem)
-            Dim dataItem As Object = item.DataItem
-            literal.SetDataBoundString(0, Convert.ToString(dataItem("DPC_DESC"), CultureInfo.CurrentCulture))
+            literal.SetDataBoundString(0, Convert.ToString(item.DataItem("DPC_DESC"), CultureInfo.CurrentCulture))
         End Sub
 
         <DebuggerNonUserCode()>
@@ -439,8 +427,7 @@ Namespace ASP
             Dim item As RepeaterItem
             Dim input As HtmlInputText = CType(sender, HtmlInputText)
             item = CType(input.BindingContainer, RepeaterItem)
-            Dim dataItem As Object = item.DataItem
-            input.Value = Convert.ToString(dataItem("PDC_DESC"), CultureInfo.CurrentCulture)
+            input.Value = Convert.ToString(item.DataItem("PDC_DESC"), CultureInfo.CurrentCulture)
         End Sub
 
         <DebuggerNonUserCode()>
@@ -460,8 +447,7 @@ Namespace ASP
             Dim item As RepeaterItem
             Dim input As HtmlInputText = CType(sender, HtmlInputText)
             item = CType(input.BindingContainer, RepeaterItem)
-            Dim dataItem As Object = item.DataItem
-            input.Value = Convert.ToString(dataItem("DPC_VITALFIELD"), CultureInfo.CurrentCulture)
+            input.Value = Convert.ToString(item.DataItem("DPC_VITALFIELD"), CultureInfo.CurrentCulture)
         End Sub
 
         <DebuggerNonUserCode()>
@@ -628,8 +614,7 @@ Namespace ASP
             Dim item As RepeaterItem
             Dim input As HtmlInputText = CType(sender, HtmlInputText)
             item = CType(input.BindingContainer, RepeaterItem)
-            Dim dataItem As Object = item.DataItem
-            input.Value = Convert.ToString(dataItem("DPC_DROPDOWNDATA"), CultureInfo.CurrentCulture)
+            input.Value = Convert.ToString(item.DataItem("DPC_DROPDOWNDATA"), CultureInfo.CurrentCulture)
         End Sub
 
         <DebuggerNonUserCode()>
@@ -648,11 +633,10 @@ Namespace ASP
             Dim item As RepeaterItem
             Dim input As HtmlInputText = CType(sender, HtmlInputText)
             item = CType(input.BindingContainer, RepeaterItem)
-            Dim dataItem As Object = item.DataItem
             ' CurrentCulture sets how a non-string DPN_ORDER is written. A decimal 1.5 renders as
             ' "1,5" under a culture with a comma separator, and parsing it back must use the same
             ' culture.
-            input.Value = Convert.ToString(dataItem("DPN_ORDER"), CultureInfo.CurrentCulture)
+            input.Value = Convert.ToString(item.DataItem("DPN_ORDER"), CultureInfo.CurrentCulture)
         End Sub
 
         ''' <summary>
