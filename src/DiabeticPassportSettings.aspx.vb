@@ -46,15 +46,13 @@ Public Class EMR_DiabeticPassportSettings
     End Sub
     Public Sub GetDiabeticPassportSettings()
         Try
-            Dim dt As New DataTable
             Dim objSettings As New SettingsBLL
             ' With no Type in the request, the diabetic passport rows ("D") are loaded.
             Dim Type As String = "D"
             If Len(Request("Type")) > 0 Then
                 Type = Request("Type")
             End If
-            dt = objSettings.GetDiabeticPassportSettings(Type)
-            rptTemplate.DataSource = dt
+            rptTemplate.DataSource = objSettings.GetDiabeticPassportSettings(Type)
             rptTemplate.DataBind()
         Catch ex As Exception
             Dim objGen As New GenFunction
